@@ -3,9 +3,10 @@ Imports System.Text
 
 ''' <summary>
 ''' Builds the string resource of ~/PharmacyStore/QuotationLinking.aspx. Each file of the slice
-''' folder is named OFFSET-SIZE.txt and holds the real text of one slice. Line breaks become CRLF,
-''' spaces are padded after the slice's first line break up to its size, the slices are joined
-''' in offset order, checked against the resource's size and written as a .res file: an empty entry, then type 10, name 101, language 0.
+''' folder is named OFFSET-SIZE.txt and holds the real text of one slice and a final line break.
+''' Line breaks become CRLF, spaces are padded after the slice's first line break up to its size,
+''' the slices are joined in offset order, checked against the resource's size and written as a
+''' .res file: an empty entry, then type 10, name 101, language 0.
 ''' </summary>
 Module Program
     Function Main(args As String()) As Integer
@@ -16,7 +17,9 @@ Module Program
         Dim data As New MemoryStream
         For Each slice In slices
             If slice.Offset <> data.Length Then Return Fail($"no slice at offset {data.Length}")
+            ' The file's own final line break is not part of the slice.
             Dim text = File.ReadAllText(slice.File).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
+            If text.EndsWith(vbCrLf) Then text = text.Substring(0, text.Length - 2)
             Dim bytes = Encoding.UTF8.GetByteCount(text)
             If bytes > slice.Size Then Return Fail($"{slice.File} is {bytes - slice.Size} bytes too long")
             Dim lineBreak = text.IndexOf(vbCrLf)
