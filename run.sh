@@ -9,6 +9,7 @@ root=$(cd "$(dirname "$0")" && pwd)
 run=$root/.run
 pg_port=55432 fcgi_port=9101 web_port=8080
 url=http://127.0.0.1:$web_port/PharmacyStore/QuotationLinking.aspx
+pg_bin=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -n 1)
 as_postgres() { runuser -u postgres -- "$@"; }
 
 build() {
@@ -19,16 +20,20 @@ build() {
 stop() {
   [ -f "$run/nginx.pid" ] && nginx -c "$run/nginx.conf" -s quit 2>/dev/null || true
   [ -f "$run/fcgi.pid" ] && kill "$(cat "$run/fcgi.pid")" 2>/dev/null || true
-  [ -d "$run/pg" ] && as_postgres pg_ctl -D "$run/pg" -m fast -w stop >/dev/null 2>&1 || true
+  [ -e "$run/pg" ] && as_postgres "$pg_bin/pg_ctl" -D "$run/pg/data" -m fast -w stop >/dev/null 2>&1 || true
+  [ -L "$run/pg" ] && rm -rf "$(readlink "$run/pg")"
   rm -rf "$run"
 }
 
 start() {
   stop
   build
-  mkdir -p "$run/tmp" && chmod 777 "$run" && chown postgres "$run"
-  as_postgres initdb -D "$run/pg" -U postgres --auth=trust >/dev/null
-  as_postgres pg_ctl -D "$run/pg" -l "$run/pg.log" -w start -o "-p $pg_port -k $run -c listen_addresses=127.0.0.1" >/dev/null
+  mkdir -p "$run/pg" "$run/tmp"
+  # PostgreSQL runs as the postgres user: where it cannot reach .run, its folder is in /tmp, linked from .run/pg.
+  if ! as_postgres test -x "$run"; then rmdir "$run/pg" && ln -s "$(mktemp -d /tmp/quotation-linking-pg.XXXXXX)" "$run/pg"; fi
+  local pg; pg=$(readlink -f "$run/pg"); chown postgres "$pg"
+  as_postgres "$pg_bin/initdb" -D "$pg/data" -U postgres --auth=trust >/dev/null
+  as_postgres "$pg_bin/pg_ctl" -D "$pg/data" -l "$pg/pg.log" -w start -o "-p $pg_port -k $pg -c listen_addresses=127.0.0.1" >/dev/null
   psql -h 127.0.0.1 -p $pg_port -U postgres -qc "CREATE DATABASE pharmacy"
   psql -h 127.0.0.1 -p $pg_port -U postgres -d pharmacy -q -v ON_ERROR_STOP=1 -f "$root/db/schema.sql" -f "$root/db/sample.sql" >/dev/null
   fastcgi-mono-server4 /applications=/:"$root/src" /socket=tcp:127.0.0.1:$fcgi_port >"$run/fcgi.log" 2>&1 &
