@@ -10,7 +10,7 @@ run=$root/.run
 pg_port=55432 fcgi_port=9101 web_port=8080
 url=http://127.0.0.1:$web_port/PharmacyStore/QuotationLinking.aspx
 pg_bin=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -n 1)
-as_postgres() { runuser -u postgres -- "$@"; }
+as_postgres() { (cd / && runuser -u postgres -- "$@"); }
 
 build() {
   (cd "$root/src" && npm ci --no-audit --no-fund --loglevel=error)
@@ -20,8 +20,9 @@ build() {
 stop() {
   [ -f "$run/nginx.pid" ] && nginx -c "$run/nginx.conf" -s quit 2>/dev/null || true
   [ -f "$run/fcgi.pid" ] && kill "$(cat "$run/fcgi.pid")" 2>/dev/null || true
-  [ -e "$run/pg" ] && as_postgres "$pg_bin/pg_ctl" -D "$run/pg/data" -m fast -w stop >/dev/null 2>&1 || true
-  [ -L "$run/pg" ] && rm -rf "$(readlink "$run/pg")"
+  local pg; pg=$(readlink -f "$run/pg" || true)
+  [ -d "$pg" ] && as_postgres "$pg_bin/pg_ctl" -D "$pg/data" -m fast -w stop >/dev/null 2>&1 || true
+  [ -L "$run/pg" ] && rm -rf "$pg"
   rm -rf "$run"
 }
 
