@@ -18,6 +18,7 @@ Public Class JobTests
         Dim response = site.Open()
         Assert.Equal(HttpStatusCode.Redirect, response.StatusCode)
         Assert.Equal("/Login.aspx", response.Headers.Location.OriginalString)
+        Assert.DoesNotContain("form1", response.Content.ReadAsStringAsync().Result)
 
         site.SignIn()
         Dim fields = site.FormFields()

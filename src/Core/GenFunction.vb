@@ -1,5 +1,6 @@
 Imports System.Globalization
 Imports System.IO
+Imports System.Threading
 Imports System.Web
 Imports System.Web.UI
 
@@ -23,6 +24,11 @@ Namespace Cylaza.Mediware.CAS.Core
             Directory.CreateDirectory(folder)
             File.AppendAllText(Path.Combine(folder, "error.log"),
                                Date.Now.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) & " " & message & " " & s1 & s2 & " " & Convert.ToString(ex) & Environment.NewLine)
+            ' A request ended by Response.End passes through the catch that logs it. On Mono the work
+            ' done in that catch can drop the pending abort on a first request, and the page would run
+            ' on after CheckSession's redirect: ask for the abort again.
+            Dim abort = TryCast(ex, ThreadAbortException)
+            If abort IsNot Nothing Then Thread.CurrentThread.Abort(abort.ExceptionState)
         End Sub
 
         ''' <summary>Registers a script to run after the page, or the partial postback, has loaded.</summary>
