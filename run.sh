@@ -41,10 +41,8 @@ start() {
   echo $! >"$run/fcgi.pid"
   sed "s|@RUN@|$run|g; s|@ROOT@|$root/src|g; s|@WEB@|$web_port|; s|@FCGI@|$fcgi_port|" "$root/nginx.conf" >"$run/nginx.conf"
   nginx -c "$run/nginx.conf"
-  # Ready when a signed-out request to the page is sent to sign-in; on Mono, page methods find the
-  # session only once the page itself has been requested.
   for _ in $(seq 60); do
-    [ "$(curl -s -o /dev/null -w '%{http_code}' "$url")" = 302 ] && break; sleep 1
+    [ "$(curl -s -o /dev/null -w '%{http_code}' "http://127.0.0.1:$web_port/Login.aspx")" = 200 ] && break; sleep 1
   done
   echo "Quotation Linking: $url"
 }
