@@ -95,9 +95,9 @@ Namespace Cylaza.Mediware.CAS.Core
 
         ''' <summary>How many order lines for the item and supplier the store made today.</summary>
         Public Function GetTodaysQuotationPrepataionAgainstSupplier(itemCode As String, storeCode As String, supplierCode As String) As Integer
-            Return CInt(GetTable("SELECT count(*) FROM orderline l JOIN purchaseorder o ON o.orc_slno = l.orc_slno" &
-                                 " WHERE l.it_code = @it AND o.st_code = @st AND COALESCE(o.su_code, '') = @su AND o.or_date = current_date",
-                                 "it", itemCode, "st", storeCode, "su", supplierCode).Rows(0)(0))
+            Return CInt(Scalar("SELECT count(*) FROM orderline l JOIN purchaseorder o ON o.orc_slno = l.orc_slno" &
+                               " WHERE l.it_code = @it AND o.st_code = @st AND COALESCE(o.su_code, '') = @su AND o.or_date = current_date",
+                               "it", itemCode, "st", storeCode, "su", supplierCode))
         End Function
 
         ''' <summary>
@@ -176,11 +176,9 @@ Namespace Cylaza.Mediware.CAS.Core
 
         ''' <summary>Cancels the pending indent line with the reason; True when a line changed.</summary>
         Public Function CancelIndent(incSlno As String, itemCode As String, qty As Double, remarks As String) As Boolean
-            Using con = Open()
-                Return Scalar(con, "WITH u AS (UPDATE indentline SET itc_status = 'C', itc_cancelremarks = @remarks, itn_cancelqty = @qty" &
-                              " WHERE inc_slno = @inc AND it_code = @it AND itc_status = 'P' RETURNING 1) SELECT count(*) FROM u",
-                              "remarks", remarks, "qty", qty, "inc", incSlno, "it", itemCode) > 0
-            End Using
+            Return Scalar("WITH u AS (UPDATE indentline SET itc_status = 'C', itc_cancelremarks = @remarks, itn_cancelqty = @qty" &
+                          " WHERE inc_slno = @inc AND it_code = @it AND itc_status = 'P' RETURNING 1) SELECT count(*) FROM u",
+                          "remarks", remarks, "qty", qty, "inc", incSlno, "it", itemCode) > 0
         End Function
 
         Private Shared Function Open() As NpgsqlConnection
@@ -202,6 +200,12 @@ Namespace Cylaza.Mediware.CAS.Core
                 adapter.Fill(dt)
             End Using
             Return dt
+        End Function
+
+        Private Shared Function Scalar(sql As String, ParamArray parameters As Object()) As Object
+            Using con = Open()
+                Return Scalar(con, sql, parameters)
+            End Using
         End Function
 
         Private Shared Function Scalar(con As NpgsqlConnection, sql As String, ParamArray parameters As Object()) As Object
