@@ -344,7 +344,7 @@ Partial Class PharmacyStore_QuotationLinking
                 If CType(ri.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
                     If ds.Tables(1).Select("it_code='" & CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim & "'").Count = 1 Then
 
-                        CType(ri.FindControl("txtRate"), HtmlControls.HtmlInputText).Value = FormatNumber(Val(ds.Tables(1).Select("it_code='" & CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim & "'")(0)("qun_rate")), hidInventoryDecimal.Value)
+                        CType(ri.FindControl("txtRate"), HtmlControls.HtmlInputText).Value = FormatNumber(Val(ds.Tables(1).Select("it_code='" & CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim & "'")(0)("qun_rate")), hidInventoryDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                         CType(ri.FindControl("hidQuotSlno"), HtmlControls.HtmlInputHidden).Value = ds.Tables(1).Select("it_code='" & CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim & "'")(0)("quc_slno")
                         CType(ri.FindControl("txtQtationNo"), HtmlControls.HtmlInputText).Value = ds.Tables(0).Select("quc_slno='" & ds.Tables(1).Select("it_code='" & CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim & "'")(0)("quc_slno") & "'")(0)("qu_no")
 
@@ -396,7 +396,7 @@ Partial Class PharmacyStore_QuotationLinking
                     If ds.Tables.Count > 1 Then
 
                         If ds.Tables("QuoMaster").Rows.Count > 0 And ds.Tables("QuoDetail").Rows.Count > 0 Then
-                            CType(ri.FindControl("txtRate"), HtmlControls.HtmlInputText).Value = FormatNumber(Val(ds.Tables("QuoDetail").Rows(0)("qun_rate")), hidInventoryDecimal.Value)
+                            CType(ri.FindControl("txtRate"), HtmlControls.HtmlInputText).Value = FormatNumber(Val(ds.Tables("QuoDetail").Rows(0)("qun_rate")), hidInventoryDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                             CType(ri.FindControl("hidQuotSlno"), HtmlControls.HtmlInputHidden).Value = ds.Tables("QuoMaster").Rows(0)("quc_slno")
                             CType(ri.FindControl("txtQtationNo"), HtmlControls.HtmlInputText).Value = ds.Tables("QuoDetail").Rows(0)("qu_no")
                             CType(ri.FindControl("txtSupname"), HtmlControls.HtmlInputText).Value = ds.Tables("QuoMaster").Rows(0)("SUC_NAME")

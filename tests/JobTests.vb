@@ -67,11 +67,14 @@ Public Class JobTests
 
     <Fact>
     Public Sub LinkSingleQuotationLinksItemsWithExactlyOneValidQuotation()
+        Site.Execute("UPDATE quotationline SET qun_rate = 1250.50 WHERE quc_slno = '1' AND it_code = 'I001'")
         site.SignIn()
         site.PostBack("btnTempSingleQutation", New Dictionary(Of String, String) From {{"hidTempItemCodes", AllItems}})
         Assert.Equal({"QT/0001", "", "", "QT/0001", ""}, Column("txtQtationNo"))
         Assert.Equal({"S001", "", "", "S001", ""}, Column("hidSuCode"))
-        Assert.Equal({"1.2500", "4.4000", "0.8000", "3.1000", "1.9000"}, Column("txtRate"))
+        Assert.Equal({"1250.5000", "4.4000", "0.8000", "3.1000", "1.9000"}, Column("txtRate"))
+        site.PostBack("BtnSave")
+        Assert.Equal("1250.5000 1250.5000", Site.Scalar("SELECT inn_rate || ' ' || pdn_rate FROM orderline WHERE it_code = 'I001'"))
 
         site.PostBack("btnTempSingleQutation", New Dictionary(Of String, String) From {{"hidTempItemCodes", "I003,"}})
         Assert.Contains("ShowError('Warning','No Quotations Found ');", site.Html)
@@ -79,10 +82,13 @@ Public Class JobTests
 
     <Fact>
     Public Sub LinkLastQuotationTakesTheNewestFromTheRowsSupplier()
+        Site.Execute("UPDATE quotationline SET qun_rate = 1250.50 WHERE quc_slno = '2' AND it_code = 'I002'")
         site.SignIn()
         site.PostBack("btnTemplastQuotationLinking", New Dictionary(Of String, String) From {{Site.RowField(1, "hidSuCode"), "S002"}})
         Assert.Equal({"QT/0001", "QT/0002", "", "QT/0001", "QT/0004"}, Column("txtQtationNo"))
         Assert.Equal({"MEDLINE TRADERS", "APEX PHARMA DISTRIBUTORS", "", "MEDLINE TRADERS", "APEX PHARMA DISTRIBUTORS"}, Column("txtSupname"))
+        site.PostBack("BtnSave")
+        Assert.Equal("1250.5000 1250.5000", Site.Scalar("SELECT inn_rate || ' ' || pdn_rate FROM orderline WHERE it_code = 'I002'"))
     End Sub
 
     <Fact>
