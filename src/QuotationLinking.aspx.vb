@@ -244,6 +244,9 @@ Partial Class PharmacyStore_QuotationLinking
             End If
             Return sbitem.ToString
         Catch ex As Exception
+            Dim objGF As New GenFunction
+            objGF.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " _
+                                          & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             Return ""
         Finally
 
@@ -291,7 +294,7 @@ Partial Class PharmacyStore_QuotationLinking
                 Return FormatNumber(CDbl(Val), CInt(dt.Rows(0)("HON_DECIMAL")), TriState.UseDefault, TriState.UseDefault, TriState.False)
             End If
         Else
-            Return FormatNumber(CDbl(Val), 2, TriState.UseDefault, TriState.UseDefault, TriState.False)
+            Return FormatNumber(CDbl(IIf(IsDBNull(Val), 0, Val)), 2, TriState.UseDefault, TriState.UseDefault, TriState.False)
         End If
     End Function
 
@@ -440,6 +443,10 @@ Partial Class PharmacyStore_QuotationLinking
                     SetScreenDisplayChangesIfAny()
                     Exit Sub
                 End If
+            ElseIf retval = False Then
+                _genFun.RunScript(Me, "ShowError('Error','Failed to save quotation ');", True)
+                SetScreenDisplayChangesIfAny()
+                Exit Sub
             End If
         End If
 
@@ -675,7 +682,7 @@ Partial Class PharmacyStore_QuotationLinking
                         cntQtn = cntQtn + 1
                         SupCode = Trim(CType(ri.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value)
 
-                        If Not prevSupcode.Contains(SupCode) Then
+                        If Not (", " & prevSupcode).Contains(", " & SupCode & ", ") Then
                             prevSupcode = prevSupcode + SupCode + ", "
                             objQtn = New StoreQuotationDTO
                             objQtnDto = New StoreQuotationDTO
@@ -687,7 +694,7 @@ Partial Class PharmacyStore_QuotationLinking
 
                             For Each ci As System.Web.UI.WebControls.RepeaterItem In rptQutationLinking.Items
 
-                                If SupCode = Trim(CType(ci.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value) Then
+                                If SupCode = Trim(CType(ci.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value) And CType(ci.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
                                     objQtnDtlVar = New StoreQuotationDetlDTO
                                     objQtnDtlVar.StrItemCode = Trim(CType(ci.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value)
                                     objQtnDtlVar.NumRate = Val(Trim(CType(ci.FindControl("txtRate"), HtmlControls.HtmlInputText).Value))
@@ -746,7 +753,7 @@ Partial Class PharmacyStore_QuotationLinking
                                 For Each ci1 As System.Web.UI.WebControls.RepeaterItem In rptQutationLinking.Items
                                     If CType(ci1.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
 
-                                        If SupCode = UCase(Trim(CType(ci1.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value)) Then
+                                        If UCase(SupCode) = UCase(Trim(CType(ci1.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value)) Then
                                             CType(ci1.FindControl("hidQuotSlno"), HtmlControls.HtmlInputHidden).Value = UCase(Trim(objQtn.QuoSlNo))
                                             CType(ci1.FindControl("txtQtationNo"), HtmlControls.HtmlInputText).Value = Trim(objQtn.QuNo)
                                         End If
@@ -768,6 +775,8 @@ Partial Class PharmacyStore_QuotationLinking
             End If
 
         Catch ex As Exception
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " _
+                                          & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             Return False
         Finally
         End Try

@@ -156,6 +156,22 @@ Public Class JobTests
         Assert.Equal("QT/0006 S003 I002 4.1800 11.4950", Site.Scalar(
             "SELECT q.qu_no || ' ' || q.su_code || ' ' || l.it_code || ' ' || l.qun_rate || ' ' || l.qun_taxamount FROM quotation q JOIN quotationline l USING (quc_slno) WHERE q.quc_slno = '6'"))
         Assert.Equal("6 S003", Site.Scalar("SELECT l.quc_slno || ' ' || o.su_code FROM orderline l JOIN purchaseorder o USING (orc_slno) WHERE l.it_code = 'I002'"))
+
+        ' Each supplier's quotation holds its own kept rows, though code S00 stands inside S001; a removed row is left out.
+        Site.Execute("INSERT INTO supplier VALUES ('S00', 'PRIME PHARMA')")
+        Dim supplier = Function(row As Integer, name As String, code As String, rate As String) New Dictionary(Of String, String) From {
+            {Site.RowField(row, "txtSupname"), name}, {Site.RowField(row, "hidSuCode"), code}, {Site.RowField(row, "txtRate"), rate}}
+        Dim removed = supplier(2, "MEDLINE TRADERS", "S001", "3.00")
+        removed(Site.RowField(2, "hiRemoved")) = "R"
+        site.PostBack("BtnDelete", removed)
+        site.PostBack("BtnSave", supplier(0, "MEDLINE TRADERS", "S001", "1.18").Concat(supplier(1, "PRIME PHARMA", "S00", "0.75")).ToDictionary(Function(f) f.Key, Function(f) f.Value))
+        Assert.Equal("S001 I001, S00 I003", Site.Scalar("SELECT string_agg(q.su_code || ' ' || l.it_code, ', ' ORDER BY q.quc_slno) FROM quotation q JOIN quotationline l USING (quc_slno) WHERE q.quc_slno > '6'"))
+        Assert.Equal("I001 I003", Site.Scalar("SELECT string_agg(it_code, ' ' ORDER BY it_code) FROM orderline WHERE quc_slno > '6'"))
+
+        ' A quotation that fails to save stops the save.
+        site.PostBack("BtnSave", supplier(0, "MEDLINE TRADERS", "S001", "3.00").Concat(supplier(1, "OLD SUPPLIER", "S009", "1.50")).ToDictionary(Function(f) f.Key, Function(f) f.Value))
+        Assert.Contains("ShowError('Error','Failed to save quotation ');", site.Html)
+        Assert.Equal(0L, Site.Scalar("SELECT count(*) FROM orderline WHERE it_code = 'I004'"))
     End Sub
 
     <Fact>
