@@ -620,7 +620,6 @@ Partial Class PharmacyStore_QuotationLinking
 
     <WebMethod()> _
     Public Shared Function LoadAjax(ByVal paramData As Dictionary(Of String, String)) As String
-        Dim objBLL As New LabResultBLL
         Dim objGF As GenFunction
         Dim objDt As New DataTable
         Dim strHtml As New StringBuilder
