@@ -103,9 +103,8 @@ Partial Class PharmacyStore_QuotationLinking
             End If
             Dim sbitem As New StringBuilder
 
-            Dim objpharbll As New PharmacyStoreBLL
             Dim objCommonParam As StoreParameterDto
-            objCommonParam = objpharbll.LoadCommonParameters(HttpContext.Current.Session("StoreCounter"), HttpContext.Current.Session("HoCode"))
+            objCommonParam = ObjBll.LoadCommonParameters(HttpContext.Current.Session("StoreCounter"), HttpContext.Current.Session("HoCode"))
 
             If objCommonParam.PSN_QUOTMANUFWISE = "N" Then
                 objdt = ObjBll.GetQutationsAgainstItem(ItmCode, dtFDate)
@@ -336,7 +335,6 @@ Partial Class PharmacyStore_QuotationLinking
 
     'Get the Single Qutations
     Protected Sub btnTempSingleQutation_ServerClick(sender As Object, e As EventArgs) Handles btnTempSingleQutation.ServerClick
-        Dim dt As New DataTable
         Dim ds As New DataSet
         Dim objblk As New PharmacyStoreBLL
         Try
@@ -381,14 +379,11 @@ Partial Class PharmacyStore_QuotationLinking
             objGen.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " _
                                         & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             objGen.RunScript(Me, "ShowError('Error','Failed to link single quotation ');", True)
-        Finally
-            dt.Dispose()
         End Try
     End Sub
 
     'Get last single Quotaton
     Protected Sub btnTemplastQuotationLinking_ServerClick(sender As Object, e As EventArgs) Handles btnTemplastQuotationLinking.ServerClick
-        Dim dt As New DataTable
         Dim ds As New DataSet
         Dim objblk As New PharmacyStoreBLL
         Try
@@ -423,8 +418,6 @@ Partial Class PharmacyStore_QuotationLinking
             objGen.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " _
                                         & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             objGen.RunScript(Me, "ShowError('Error','Failed to link single quotation ');", True)
-        Finally
-            dt.Dispose()
         End Try
     End Sub
 
@@ -456,7 +449,7 @@ Partial Class PharmacyStore_QuotationLinking
             Dim LoadQuotationCount As Integer = 0
             For Each ri As System.Web.UI.WebControls.RepeaterItem In rptQutationLinking.Items
 
-                If CType(ri.FindControl("hidQuotSlno"), HtmlControls.HtmlInputHidden).Value.Trim.Trim.Length > 0 And CType(ri.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
+                If CType(ri.FindControl("hidQuotSlno"), HtmlControls.HtmlInputHidden).Value.Trim.Length > 0 And CType(ri.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
                     objStoreIndentDto = New StoreQuotationLinking
                     With objStoreIndentDto
                         If Val(objIssueB.GetTodaysQuotationPrepataionAgainstSupplier(CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim, Session("StoreCounter"), CType(ri.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value.Trim)) > 0 Then
@@ -515,9 +508,7 @@ Partial Class PharmacyStore_QuotationLinking
                 SetScreenDisplayChangesIfAny()
                 Exit Sub
             End If
-            Dim retval As Boolean
-            retval = False
-            retval = objIssueB.SaveQuotationLinking(lstObj)
+            Dim retval As Boolean = objIssueB.SaveQuotationLinking(lstObj)
 
             If retval = True Then
                 _genFun.RunScript(Me, "ShowError('Info','Data saved ')", True)
@@ -671,14 +662,12 @@ Partial Class PharmacyStore_QuotationLinking
             Dim objQtnDto As StoreQuotationDTO
             Dim objQtnDtlVar As StoreQuotationDetlDTO
             Dim objQtn As StoreQuotationDTO
-            Dim cntQtn As Integer = 0
             Dim prevSupcode As String = ""
             Dim SupCode As String = ""
 
             For Each ri As System.Web.UI.WebControls.RepeaterItem In rptQutationLinking.Items
                 If CType(ri.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
                     If (CType(ri.FindControl("txtSupname"), HtmlControls.HtmlInputText).Value.Trim.Length > 0 And CType(ri.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value.Trim.Length > 0) Then
-                        cntQtn = cntQtn + 1
                         SupCode = Trim(CType(ri.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value)
 
                         If Not (", " & prevSupcode).Contains(", " & SupCode & ", ") Then
