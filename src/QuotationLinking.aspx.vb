@@ -336,10 +336,10 @@ Partial Class PharmacyStore_QuotationLinking
     'Get the Single Qutations
     Protected Sub btnTempSingleQutation_ServerClick(sender As Object, e As EventArgs) Handles btnTempSingleQutation.ServerClick
         Dim ds As New DataSet
-        Dim objblk As New PharmacyStoreBLL
+        Dim objBLL As New PharmacyStoreBLL
         Try
             Dim LoadQuotationCount As Integer = 0
-            ds = objblk.GetSingleQuotations(hidTempItemCodes.Value.Trim.TrimEnd(","c))
+            ds = objBLL.GetSingleQuotations(hidTempItemCodes.Value.Trim.TrimEnd(","c))
             For Each ri As System.Web.UI.WebControls.RepeaterItem In rptQutationLinking.Items
 
                 If CType(ri.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
@@ -385,12 +385,12 @@ Partial Class PharmacyStore_QuotationLinking
     'Get last single Quotaton
     Protected Sub btnTemplastQuotationLinking_ServerClick(sender As Object, e As EventArgs) Handles btnTemplastQuotationLinking.ServerClick
         Dim ds As New DataSet
-        Dim objblk As New PharmacyStoreBLL
+        Dim objBLL As New PharmacyStoreBLL
         Try
             Dim LoadQuotationCount As Integer = 0
             For Each ri As System.Web.UI.WebControls.RepeaterItem In rptQutationLinking.Items
                 If CType(ri.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
-                    ds = objblk.GetLastQuotations(CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim, CType(ri.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value.Trim)
+                    ds = objBLL.GetLastQuotations(CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim, CType(ri.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value.Trim)
                     If ds.Tables.Count > 1 Then
 
                         If ds.Tables("QuoMaster").Rows.Count > 0 And ds.Tables("QuoDetail").Rows.Count > 0 Then
@@ -424,10 +424,10 @@ Partial Class PharmacyStore_QuotationLinking
     'Save Call is commit
     Protected Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
         'Save the datatable
-        Dim objDtInd As New DataTable
-        Dim objIssueB As New PharmacyStoreBLL
+        Dim objDtLastPurchaseDetails As New DataTable
+        Dim objBLL As New PharmacyStoreBLL
         Dim lstObj As New List(Of StoreQuotationLinking)
-        Dim objStoreIndentDto As StoreQuotationLinking
+        Dim objLinkingDto As StoreQuotationLinking
         If hidQUOTBASEDONOFFERITEM.Value = "Y" Then
             Dim retval As Object = PrepareQuotationAndSave()
             If Not TypeOf (retval) Is Boolean Then
@@ -443,16 +443,16 @@ Partial Class PharmacyStore_QuotationLinking
             End If
         End If
 
-        objDtInd = objIssueB.GetLastPurchaseDetails()
+        objDtLastPurchaseDetails = objBLL.GetLastPurchaseDetails()
         Try
             Dim ItemCodes As String = ""
             Dim LoadQuotationCount As Integer = 0
             For Each ri As System.Web.UI.WebControls.RepeaterItem In rptQutationLinking.Items
 
                 If CType(ri.FindControl("hidQuotSlno"), HtmlControls.HtmlInputHidden).Value.Trim.Length > 0 And CType(ri.FindControl("hiRemoved"), HtmlControls.HtmlInputHidden).Value <> "R" Then
-                    objStoreIndentDto = New StoreQuotationLinking
-                    With objStoreIndentDto
-                        If Val(objIssueB.GetTodaysQuotationPrepataionAgainstSupplier(CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim, Session("StoreCounter"), CType(ri.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value.Trim)) > 0 Then
+                    objLinkingDto = New StoreQuotationLinking
+                    With objLinkingDto
+                        If Val(objBLL.GetTodaysQuotationPrepataionAgainstSupplier(CType(ri.FindControl("hidItemCode"), HtmlControls.HtmlInputHidden).Value.Trim, Session("StoreCounter"), CType(ri.FindControl("hidSuCode"), HtmlControls.HtmlInputHidden).Value.Trim)) > 0 Then
                             _genFun.RunScript(Me, "ShowErrorQ('Warning','Order already prepared for item " & CType(ri.FindControl("hidItemName"), HtmlControls.HtmlInputHidden).Value.Trim & " with supplier " & CType(ri.FindControl("txtSupname"), HtmlControls.HtmlInputText).Value.Trim & " today');", True)
                             CType(ri.FindControl("txtSupname"), HtmlControls.HtmlInputText).Focus()
                             _genFun.RunScript(Me, "$('#BtnLinkSingleQuotation').removeAttr('disabled');", True)
@@ -489,15 +489,15 @@ Partial Class PharmacyStore_QuotationLinking
                         .PHA_STOCK = Val(CType(ri.FindControl("hdnphastock"), HtmlControls.HtmlInputHidden).Value.Trim)
 
                         Dim objDtLastPurchase As New DataTable
-                        If objDtInd.Select("IT_CODE='" & Trim(.IT_CODE) & "'").Count > 0 Then
-                            objDtLastPurchase = objDtInd.Select("IT_CODE='" & Trim(.IT_CODE) & "'").CopyToDataTable()
+                        If objDtLastPurchaseDetails.Select("IT_CODE='" & Trim(.IT_CODE) & "'").Count > 0 Then
+                            objDtLastPurchase = objDtLastPurchaseDetails.Select("IT_CODE='" & Trim(.IT_CODE) & "'").CopyToDataTable()
                         End If
                         If objDtLastPurchase.Rows.Count > 0 Then
                             .ORNfree = objDtLastPurchase.Rows(0)("PDN_FREE")
                         End If
                     End With
                     LoadQuotationCount = LoadQuotationCount + 1
-                    lstObj.Add(objStoreIndentDto)
+                    lstObj.Add(objLinkingDto)
                 End If
             Next
             If LoadQuotationCount = 0 Then
@@ -508,7 +508,7 @@ Partial Class PharmacyStore_QuotationLinking
                 SetScreenDisplayChangesIfAny()
                 Exit Sub
             End If
-            Dim retval As Boolean = objIssueB.SaveQuotationLinking(lstObj)
+            Dim retval As Boolean = objBLL.SaveQuotationLinking(lstObj)
 
             If retval = True Then
                 _genFun.RunScript(Me, "ShowError('Info','Data saved ')", True)
